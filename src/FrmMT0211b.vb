@@ -155,6 +155,17 @@ Public Class FrmMT0211b
     Private Sub subSTRAT()
         Dim lng As Integer = CInt(glngCD)
 
+        '送信済みの発注データ読込
+        mintTENPO = gintIni店舗
+        gDBTable.Clear()
+        Using cmd As New Npgsql.NpgsqlCommand("SELECT * FROM HACYU WHERE KAISYA = @KAISYA AND TENPO = @TENPO AND SENDDATE <> 0 ORDER BY S_DATE, SIIRE, DENP, GYO", gobjCommDB.mcnnMate)
+            cmd.Parameters.AddWithValue("KAISYA", gintIni会社)
+            cmd.Parameters.AddWithValue("TENPO", mintTENPO)
+            Using adp As New Npgsql.NpgsqlDataAdapter(cmd)
+                adp.Fill(gDBTable)
+            End Using
+        End Using
+
         Call sub内容表示(False)
 
     End Sub
@@ -510,7 +521,7 @@ SKIP_LINE:
 
     Private Function fnc登録処理() As Boolean
 
-        gobjHACYU.fncCreateTransa(0, "")
+        fnc登録処理 = gobjHACYU.fncCreateTransa(0, "")
 
     End Function
 

@@ -267,7 +267,7 @@ Module ModMT0211_Main
 	Public Const F設定 As Integer = 17
 
 	Public Sub main()
-		Dim wfrmMT0211 As mFrmMT0211
+		Dim wfrmMT0211 As FrmMT0211b
 
 		'アプリケーションのパス
 		gstrAPL_PATH = Application.StartupPath
@@ -367,7 +367,7 @@ Module ModMT0211_Main
 		End With
 
 		'モニター表示
-		wfrmMT0211 = New mFrmMT0211
+		wfrmMT0211 = New FrmMT0211b
 		' ShowDialog blocks until the screen closes. Everything below runs only after that.
 		wfrmMT0211.ShowDialog()
 		wfrmMT0211 = Nothing
