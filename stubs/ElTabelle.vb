@@ -8,19 +8,15 @@ Namespace GrapeCity.Win.ElTabelle
 
     Public Enum DirectionMode
         None
-        Horizontal
-        Vertical
         Both
     End Enum
 
     Public Enum MKeyAction
-        None
         EditorNext
     End Enum
 
     Public Enum EditType
         Text
-        Number
     End Enum
 
     <TypeConverter(GetType(TemplateDataConverter))>
@@ -82,7 +78,7 @@ Namespace GrapeCity.Win.ElTabelle
 
         Public Property AllowResize As DirectionMode
             Get
-                Return If(mSheet.AllowUserToResizeColumns, DirectionMode.Horizontal, DirectionMode.None)
+                Return If(mSheet.AllowUserToResizeColumns, DirectionMode.Both, DirectionMode.None)
             End Get
             Set(ByVal value As DirectionMode)
                 mSheet.AllowUserToResizeColumns = (value <> DirectionMode.None)
