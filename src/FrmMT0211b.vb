@@ -219,11 +219,11 @@ Public Class FrmMT0211b
                 SelectNextControl(Me.ActiveControl, True, True, True, True)
             Else
                 Call sub実行処理()
+                ' This runs even when the confirmation was answered No, so F12 always ends with only
+                ' F1 enabled and the form closed.
+                Call sub画面エンド()
+                Me.Close()
             End If
-            ' This runs even when the confirmation was answered No, so F12 always ends with only
-            ' F1 enabled and the form closed.
-            Call sub画面エンド()
-            Me.Close()
         End If
 
     End Sub

@@ -57,6 +57,15 @@ Public Class ScreenTests
         Start()
         AddLine(1, 0)
         AddLine(2, 0)
+        ' While an input error is flagged, F12 only moves the focus on: the screen and its ticks stay.
+        Dim frmErr = OpenScreen()
+        ClickChoice(frmErr, 0)
+        NnsTextBox.NnsTextBox.NnsErrValueSh = True
+        frmErr.CntFP.cntFkey_Down_Chk(cintF12)
+        NnsTextBox.NnsTextBox.NnsErrValueSh = False
+        Assert.False(frmErr.IsDisposed)
+        Assert.Equal("Checked", Row(frmErr, 0, "CHOICE"))
+        frmErr.Close()
         For Each result As DialogResult In {DialogResult.No, DialogResult.Yes}
             Dim frm = OpenScreen()
             frm.CntFP.cntFkey_Down_Chk(cintF8)
