@@ -101,7 +101,7 @@ Public Class FrmMT0211b
         Me.mrsHACYU.MaxMRows() = 0
         Me.mrsHACYU.Visible = False
 
-        Call subSTRAT()
+        Call subSTART()
 
         Me.mrsHACYU.Visible = True
 
@@ -152,7 +152,7 @@ Public Class FrmMT0211b
 
     End Sub
 
-    Private Sub subSTRAT()
+    Private Sub subSTART()
         Dim lng As Integer = CInt(glngCD)
 
         '送信済みの発注データ読込
@@ -196,7 +196,7 @@ Public Class FrmMT0211b
             'スプレッドクリア
             Me.mrsHACYU.Visible = False
 
-            Call subSTRAT()
+            Call subSTART()
 
             Me.mrsHACYU.Visible = True
 
