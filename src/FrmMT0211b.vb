@@ -19,7 +19,7 @@ Public Class FrmMT0211b
     Private mblnFButton_On As Boolean
     Private mconCONTROL As Control = New Control  'フォーカス用
     Private mintTENPO As Integer
-    Private gintMaxRow As Integer
+    Private mintMaxRow As Integer
 
     ''' <summary>
     ''' Reorder method code used when a CHOICE cell is clicked; 0 gives "伝票" until F6, F7 or F8 sets
@@ -273,14 +273,14 @@ Public Class FrmMT0211b
 
         intCol = gDBTable.Columns.Count
 
-        ReDim gobjHACYU.mudtHACYU(gintMaxRow)
+        ReDim gobjHACYU.mudtHACYU(mintMaxRow)
 
         Me.mrsHACYU.AllowUserToAddMRows = True
         Me.Refresh()
         Me.mrsHACYU.Visible = False
 
         '全データカウント
-        gintMaxRow = gDBTable.Rows.Count
+        mintMaxRow = gDBTable.Rows.Count
 
         For Each dr In gDBTable.Rows
 
@@ -344,7 +344,7 @@ Public Class FrmMT0211b
                 'システム時刻
                 gobjHACYU.mintSysTime = gintSTART_Time
                 '読込最大行数
-                gobjHACYU.mintM_Read_Max = gintMaxRow
+                gobjHACYU.mintM_Read_Max = mintMaxRow
                 'プログラムID
                 gobjHACYU.mstrPGMID = gstrPGMID
 
@@ -413,7 +413,7 @@ SKIP_LINE:
 
         ' Unticked rows are only flagged to be skipped; ticked rows get send date 0 and the method
         ' read back from the sheet text.
-        For intiROW = 0 To gintMaxRow - 1
+        For intiROW = 0 To mintMaxRow - 1
 
             With gobjHACYU
 
@@ -458,7 +458,7 @@ SKIP_LINE:
 
         Me.mrsHACYU.Visible = False
 
-        For intiROW = 0 To gintMaxRow - 1
+        For intiROW = 0 To mintMaxRow - 1
 
             If Me.mrsHACYU(intiROW, "HAHOU").Value Is strHAHOUNM Then
                 Me.mrsHACYU(intiROW, "CHOICE").Text = "Checked"
