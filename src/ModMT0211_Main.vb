@@ -90,7 +90,7 @@ Module ModMT0211_Main
 	Public gintIni端末 As Integer  '//Xml初期設定.Xml端末
 	Public gstrIni端末名称 As String '//Xml初期設定.Xml端末名称
 	Public glngIni担当者 As Long '//Xml初期設定.Xml担当者
-	Public gintInt複数起動 As Integer '// Xml初期設定.Xml複数起動
+	Public gintIni複数起動 As Integer '// Xml初期設定.Xml複数起動
 	Public gstrIniオラクル As String  '//Xml初期設定.Xmlオラクル
 	Public gstrIniCSV_READ_PATH As String  '//Xml初期設定.XmlCSV_PATH
     Public gstrIniCSV_READ_PATHLast As String  '//Xml初期設定.XmlCSV_PATHLast取込用
@@ -344,7 +344,7 @@ Module ModMT0211_Main
 			gstrIni端末名称 = .Xml初期設定.Xml端末名称
 			glngIni担当者 = .Xml初期設定.Xml担当者
 
-			gintInt複数起動 = .Xml初期設定.Xml複数起動
+			gintIni複数起動 = .Xml初期設定.Xml複数起動
 			gstrIniオラクル = .Xml初期設定.Xmlオラクル
 			gstrIniCSV_READ_PATH = .Xml初期設定.XmlCSV_READ_PATH
             gstrIniCSV_READ_PATHLast = .Xml初期設定.XmlCSV_READ_PATHLast
