@@ -85,7 +85,7 @@ Public Class FrmMT0211b
 
         '処理区分部の表示
         '既定
-        mint処理区分 = 0
+        mint処理区分 = フリー
         ' This must run before sub画面初期化, which turns F1 back on after this routine disables it.
         sub処理区分画面設定()
 
@@ -372,7 +372,7 @@ SKIP_LINE:
     Private Sub sub処理区分画面設定()
 
         '初期設定
-        mint処理区分 = 0
+        mint処理区分 = フリー
 
         Fkey(cintF3) = True
         Fkey(cintF6) = True
