@@ -153,8 +153,6 @@ Public Class FrmMT0211b
     End Sub
 
     Private Sub subSTART()
-        Dim lng As Integer = CInt(glngCD)
-
         '送信済みの発注データ読込
         mintTENPO = gintIni店舗
         gDBTable.Clear()
@@ -259,19 +257,14 @@ Public Class FrmMT0211b
     ''' </summary>
     Private Sub sub内容表示(ByVal blnRet As Boolean)
 
-        Dim intCol As Integer   'DBカラム数
         Dim curKSU As Decimal   '個数（小数点あり）
         Dim intiROW As Integer  '出力行
-        Dim intI As Integer
-        Dim intR As Integer
         Dim int仕入先CD As Integer  '仕入先CD
         Dim lng商品CD As Long       '商品CD
         Dim int店CD As Integer  '店CD
         Dim str仕入先 As String '仕入先
         Dim str商品名 As String '商品名
         Dim dr As DataRow   'データロウ
-
-        intCol = gDBTable.Columns.Count
 
         ReDim gobjHACYU.mudtHACYU(mintMaxRow)
 
@@ -351,8 +344,6 @@ Public Class FrmMT0211b
             End With
 
             intiROW = intiROW + 1
-
-SKIP_LINE:
 
         Next dr
 
