@@ -164,7 +164,7 @@ Module ModMT0211_Main
 	Public gFrmMs_Get As New frmMASTER_GET.mfrmMASTER_GET
 	Public gFrmモニター明細 As New Frmモニター明細.mFrmモニター明細
 
-	'-- 色	1-I31
+	'-- 色
 	Public gcolF表示 As System.Drawing.Color = System.Drawing.Color.FromArgb(CType(40, Byte), CType(255, Byte), CType(40, Byte))
 	Public gcolF即印字 As System.Drawing.Color = System.Drawing.Color.FromArgb(CType(255, Byte), CType(130, Byte), CType(0, Byte))
 	Public gcolFＰＤＦ As System.Drawing.Color = System.Drawing.Color.FromArgb(CType(255, Byte), CType(0, Byte), CType(130, Byte))
@@ -174,7 +174,7 @@ Module ModMT0211_Main
 	Public gcolBＰＤＦ As System.Drawing.Color = System.Drawing.Color.FromArgb(CType(255, Byte), CType(190, Byte), CType(255, Byte))
 	Public gcolBＣＳＶ As System.Drawing.Color = System.Drawing.Color.FromArgb(CType(190, Byte), CType(255, Byte), CType(255, Byte))
 
-	'-- 色	1-I31
+	'-- 色
 	Public gcolFフリー As System.Drawing.Color = System.Drawing.Color.Black
 	''' <summary>
 	''' The foreground and background colours per mode reuse the RGB values of the display, instant
@@ -189,7 +189,7 @@ Module ModMT0211_Main
 	Public gcolB変更 As System.Drawing.Color = System.Drawing.Color.FromArgb(CType(255, Byte), CType(255, Byte), CType(190, Byte))
 	Public gcolB削除 As System.Drawing.Color = System.Drawing.Color.FromArgb(CType(255, Byte), CType(190, Byte), CType(255, Byte))
 	Public gcolB印字 As System.Drawing.Color = System.Drawing.Color.FromArgb(CType(190, Byte), CType(255, Byte), CType(255, Byte))
-	'-- 処理片	1-I31
+	'-- 処理片
 	Public gstrフリー処理 As String = ""
 	''' <summary>
 	''' These captions match the modes 新規, 変更, 削除 and 出力 below. フリー mode shows the empty caption.
