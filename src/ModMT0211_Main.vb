@@ -165,14 +165,14 @@ Module ModMT0211_Main
 	Public gFrmモニター明細 As New Frmモニター明細.mFrmモニター明細
 
 	'-- 色
-	Public gcolF表示 As System.Drawing.Color = System.Drawing.Color.FromArgb(CType(40, Byte), CType(255, Byte), CType(40, Byte))
-	Public gcolF即印字 As System.Drawing.Color = System.Drawing.Color.FromArgb(CType(255, Byte), CType(130, Byte), CType(0, Byte))
-	Public gcolFＰＤＦ As System.Drawing.Color = System.Drawing.Color.FromArgb(CType(255, Byte), CType(0, Byte), CType(130, Byte))
-	Public gcolFＣＳＶ As System.Drawing.Color = System.Drawing.Color.FromArgb(CType(0, Byte), CType(130, Byte), CType(255, Byte))
-	Public gcolB表示 As System.Drawing.Color = System.Drawing.Color.FromArgb(CType(190, Byte), CType(255, Byte), CType(190, Byte))
-	Public gcolB即印字 As System.Drawing.Color = System.Drawing.Color.FromArgb(CType(255, Byte), CType(255, Byte), CType(190, Byte))
-	Public gcolBＰＤＦ As System.Drawing.Color = System.Drawing.Color.FromArgb(CType(255, Byte), CType(190, Byte), CType(255, Byte))
-	Public gcolBＣＳＶ As System.Drawing.Color = System.Drawing.Color.FromArgb(CType(190, Byte), CType(255, Byte), CType(255, Byte))
+	Public gcolF表示 As System.Drawing.Color = System.Drawing.Color.FromArgb(40, 255, 40)
+	Public gcolF即印字 As System.Drawing.Color = System.Drawing.Color.FromArgb(255, 130, 0)
+	Public gcolFＰＤＦ As System.Drawing.Color = System.Drawing.Color.FromArgb(255, 0, 130)
+	Public gcolFＣＳＶ As System.Drawing.Color = System.Drawing.Color.FromArgb(0, 130, 255)
+	Public gcolB表示 As System.Drawing.Color = System.Drawing.Color.FromArgb(190, 255, 190)
+	Public gcolB即印字 As System.Drawing.Color = System.Drawing.Color.FromArgb(255, 255, 190)
+	Public gcolBＰＤＦ As System.Drawing.Color = System.Drawing.Color.FromArgb(255, 190, 255)
+	Public gcolBＣＳＶ As System.Drawing.Color = System.Drawing.Color.FromArgb(190, 255, 255)
 
 	'-- 色
 	Public gcolFフリー As System.Drawing.Color = System.Drawing.Color.Black
@@ -180,15 +180,15 @@ Module ModMT0211_Main
 	''' The foreground and background colours per mode reuse the RGB values of the display, instant
 	''' print, PDF and CSV colours above, in the same order.
 	''' </summary>
-	Public gcolF新規 As System.Drawing.Color = System.Drawing.Color.FromArgb(CType(40, Byte), CType(255, Byte), CType(40, Byte))
-	Public gcolF変更 As System.Drawing.Color = System.Drawing.Color.FromArgb(CType(255, Byte), CType(130, Byte), CType(0, Byte))
-	Public gcolF削除 As System.Drawing.Color = System.Drawing.Color.FromArgb(CType(255, Byte), CType(0, Byte), CType(130, Byte))
-	Public gcolF印字 As System.Drawing.Color = System.Drawing.Color.FromArgb(CType(0, Byte), CType(130, Byte), CType(255, Byte))
-	Public gcolBフリー As System.Drawing.Color = System.Drawing.Color.FromArgb(CType(235, Byte), CType(235, Byte), CType(235, Byte))
-	Public gcolB新規 As System.Drawing.Color = System.Drawing.Color.FromArgb(CType(190, Byte), CType(255, Byte), CType(190, Byte))
-	Public gcolB変更 As System.Drawing.Color = System.Drawing.Color.FromArgb(CType(255, Byte), CType(255, Byte), CType(190, Byte))
-	Public gcolB削除 As System.Drawing.Color = System.Drawing.Color.FromArgb(CType(255, Byte), CType(190, Byte), CType(255, Byte))
-	Public gcolB印字 As System.Drawing.Color = System.Drawing.Color.FromArgb(CType(190, Byte), CType(255, Byte), CType(255, Byte))
+	Public gcolF新規 As System.Drawing.Color = System.Drawing.Color.FromArgb(40, 255, 40)
+	Public gcolF変更 As System.Drawing.Color = System.Drawing.Color.FromArgb(255, 130, 0)
+	Public gcolF削除 As System.Drawing.Color = System.Drawing.Color.FromArgb(255, 0, 130)
+	Public gcolF印字 As System.Drawing.Color = System.Drawing.Color.FromArgb(0, 130, 255)
+	Public gcolBフリー As System.Drawing.Color = System.Drawing.Color.FromArgb(235, 235, 235)
+	Public gcolB新規 As System.Drawing.Color = System.Drawing.Color.FromArgb(190, 255, 190)
+	Public gcolB変更 As System.Drawing.Color = System.Drawing.Color.FromArgb(255, 255, 190)
+	Public gcolB削除 As System.Drawing.Color = System.Drawing.Color.FromArgb(255, 190, 255)
+	Public gcolB印字 As System.Drawing.Color = System.Drawing.Color.FromArgb(190, 255, 255)
 	'-- 処理片
 	Public gstrフリー処理 As String = ""
 	''' <summary>
